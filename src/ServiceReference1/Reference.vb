@@ -280,6 +280,469 @@ Namespace ServiceReference1
         End Sub
     End Class
     
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class CheckServerRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="CheckServer", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.CheckServerRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.CheckServerRequestBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class CheckServerRequestBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public P1 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=1)>  _
+        Public P2 As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal P1 As String, ByVal P2 As String)
+            MyBase.New
+            Me.P1 = P1
+            Me.P2 = P2
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class CheckServerResponse
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="CheckServerResponse", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.CheckServerResponseBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.CheckServerResponseBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class CheckServerResponseBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public CheckServerResult As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal CheckServerResult As String)
+            MyBase.New
+            Me.CheckServerResult = CheckServerResult
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetToolsRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetTools", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetToolsRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetToolsRequestBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetToolsRequestBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public P1 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=1)>  _
+        Public P2 As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal P1 As String, ByVal P2 As String)
+            MyBase.New
+            Me.P1 = P1
+            Me.P2 = P2
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetToolsResponse
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetToolsResponse", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetToolsResponseBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetToolsResponseBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetToolsResponseBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public GetToolsResult As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal GetToolsResult As String)
+            MyBase.New
+            Me.GetToolsResult = GetToolsResult
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetImageRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetImage", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetImageRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetImageRequestBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetImageRequestBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public P1 As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal P1 As String)
+            MyBase.New
+            Me.P1 = P1
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetImageResponse
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetImageResponse", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetImageResponseBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetImageResponseBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetImageResponseBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public GetImageResult As Byte()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal GetImageResult As Byte())
+            MyBase.New
+            Me.GetImageResult = GetImageResult
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetInstalationRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetInstalation", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetInstalationRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetInstalationRequestBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetInstalationRequestBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public P1 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=1)>  _
+        Public P2 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(Order:=2)>  _
+        Public P3 As Integer
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=3)>  _
+        Public P4 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=4)>  _
+        Public P5 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=5)>  _
+        Public P6 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=6)>  _
+        Public P7 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=7)>  _
+        Public P8 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=8)>  _
+        Public P9 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=9)>  _
+        Public P10 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=10)>  _
+        Public P11 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=11)>  _
+        Public P12 As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal P1 As String, ByVal P2 As String, ByVal P3 As Integer, ByVal P4 As String, ByVal P5 As String, ByVal P6 As String, ByVal P7 As String, ByVal P8 As String, ByVal P9 As String, ByVal P10 As String, ByVal P11 As String, ByVal P12 As String)
+            MyBase.New
+            Me.P1 = P1
+            Me.P2 = P2
+            Me.P3 = P3
+            Me.P4 = P4
+            Me.P5 = P5
+            Me.P6 = P6
+            Me.P7 = P7
+            Me.P8 = P8
+            Me.P9 = P9
+            Me.P10 = P10
+            Me.P11 = P11
+            Me.P12 = P12
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetInstalationResponse
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetInstalationResponse", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetInstalationResponseBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetInstalationResponseBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetInstalationResponseBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public GetInstalationResult As Byte()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal GetInstalationResult As Byte())
+            MyBase.New
+            Me.GetInstalationResult = GetInstalationResult
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetLicenseIdByToolVersionUserRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetLicenseIdByToolVersionUser", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetLicenseIdByToolVersionUserRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetLicenseIdByToolVersionUserRequestBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetLicenseIdByToolVersionUserRequestBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public P1 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=1)>  _
+        Public P2 As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=2)>  _
+        Public ToolName As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=3)>  _
+        Public ToolVersion As String
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal P1 As String, ByVal P2 As String, ByVal ToolName As String, ByVal ToolVersion As String)
+            MyBase.New
+            Me.P1 = P1
+            Me.P2 = P2
+            Me.ToolName = ToolName
+            Me.ToolVersion = ToolVersion
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetLicenseIdByToolVersionUserResponse
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetLicenseIdByToolVersionUserResponse", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.GetLicenseIdByToolVersionUserResponseBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.GetLicenseIdByToolVersionUserResponseBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://obmevik.org/"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class GetLicenseIdByToolVersionUserResponseBody
+        
+        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
+        Public GetLicenseIdByToolVersionUserResult As Object
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal GetLicenseIdByToolVersionUserResult As Object)
+            MyBase.New
+            Me.GetLicenseIdByToolVersionUserResult = GetLicenseIdByToolVersionUserResult
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Class LaunchedToolRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute(Name:="LaunchedTool", [Namespace]:="http://obmevik.org/", Order:=0)>  _
+        Public Body As WpfApplication1.ServiceReference1.LaunchedToolRequestBody
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal Body As WpfApplication1.ServiceReference1.LaunchedToolRequestBody)
+            MyBase.New
+            Me.Body = Body
+        End Sub
+    End Class
+    
     ''' <summary>
     ''' Every operation comes in two forms here. One takes the raw message classes through the
     ''' channel, and an overload takes plain arguments and builds those classes itself.
