@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Collections.ObjectModel
 
 Public Class Application
-    Public ObmeVikToolList As New ObservableCollection(Of ToolsExt)
+    Public HydroOfficeToolList As New ObservableCollection(Of ToolsExt)
 
     ''' <summary>
     ''' Temp is emptied on exit as well as on startup. The first failed delete stops the loop and

@@ -199,6 +199,9 @@ Class MainWindow
 
     Private Sub RibbonCommand_Settings(ByVal sender As System.Object, ByVal e As System.Windows.Input.ExecutedRoutedEventArgs)
 
+        Dim w As New ServerConnection
+        w.ShowDialog()
+
     End Sub
 
     Private Sub RibbonCommand_SetServer(ByVal sender As System.Object, ByVal e As System.Windows.Input.ExecutedRoutedEventArgs)
@@ -560,6 +563,9 @@ Class MainWindow
             Dim Screen As String = GetScreen()
             Dim IPAdress As String = GetIPAdress()
             Dim Client As New ServiceReference1.ApiSoapClient
+            If String.IsNullOrEmpty(Code.ServerURL) = False Then
+                Client.Endpoint.Address = New System.ServiceModel.EndpointAddress(Code.ServerURL & "Api.asmx")
+            End If
             Client.UninstalledTool(UserName, "", ToolId, ComputerName, CpuID, HardDriveID, OsName, OsEdition, OsVersion, OsBits, Screen, IPAdress)
 
         Catch ex As Exception
@@ -582,6 +588,9 @@ Class MainWindow
             Dim IPAdress As String = GetIPAdress()
 
             Dim Client As New ServiceReference1.ApiSoapClient
+            If String.IsNullOrEmpty(Code.ServerURL) = False Then
+                Client.Endpoint.Address = New System.ServiceModel.EndpointAddress(Code.ServerURL & "Api.asmx")
+            End If
             Client.LaunchedTool(UserName, "", ToolID, ComputerName, CpuID, HardDriveID, OsName, OsEdition, OsVersion, OsBits, Screen, IPAdress)
 
         Catch ex As Exception
