@@ -1,0 +1,2 @@
+@echo Free Tool 1.0 is running.
+@pause

@@ -1,0 +1,2 @@
+@echo Commercial Tool 2.1 is running with licence hash %1.
+@pause
