@@ -70,13 +70,11 @@ Public Class Ribbon
     End Property
 End Class
 
+''' <summary>
+''' The menu's heading item, showing its Command's LabelTitle and holding the menu's items.
+''' </summary>
 Public Class RibbonApplicationMenu
-    Inherits MenuItem
-
-    Protected Overrides Sub OnPropertyChanged(e As DependencyPropertyChangedEventArgs)
-        If e.Property Is CommandProperty Then Header = Attach(Me, e.NewValue)
-        MyBase.OnPropertyChanged(e)
-    End Sub
+    Inherits RibbonApplicationMenuItem
 End Class
 
 Public Class RibbonApplicationMenuItem
