@@ -117,11 +117,8 @@ Public Module ApiServer
                 Return
         End Select
         Dim response As New XElement(ServiceNamespace + (name & "Response"))
-        If TypeOf result Is Byte() Then
-            response.Add(New XElement(ServiceNamespace + (name & "Result"), Convert.ToBase64String(result)))
-        ElseIf result IsNot Nothing Then
-            response.Add(New XElement(ServiceNamespace + (name & "Result"), result))
-        End If
+        If TypeOf result Is Byte() Then result = Convert.ToBase64String(result)
+        If result IsNot Nothing Then response.Add(New XElement(ServiceNamespace + (name & "Result"), result))
         Reply(context, 200, "text/xml", Envelope(response).ToString())
     End Sub
 
