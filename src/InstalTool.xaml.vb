@@ -34,9 +34,7 @@ Public Class InstalTool
                 ToolID = btn.Tag
                 Dim thr As New System.Threading.Thread(Sub()
                                                            LoadToolForInstal(ToolID)
-                                                           Dim dispatcherOp2 As System.Windows.Threading.DispatcherOperation = BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(Sub()
-                                                                                                                                                                                                                                     End Sub))
-                                                           AddHandler dispatcherOp2.Completed, AddressOf dispatcherOp2_Completed
+                                                           BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf dispatcherOp2_Completed))
                                                        End Sub)
                 thr.Start()
             Else
@@ -176,9 +174,7 @@ Public Class InstalTool
                 ''Go thread
                 Dim thr As New System.Threading.Thread(Sub()
                                                            GetData()
-                                                           Dim dispatcherOp As System.Windows.Threading.DispatcherOperation = BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(Sub()
-                                                                                                                                                                                                                                    End Sub))
-                                                           AddHandler dispatcherOp.Completed, AddressOf dispatcherOp_Completed
+                                                           BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf dispatcherOp_Completed))
                                                        End Sub)
                 thr.Start()
             Else

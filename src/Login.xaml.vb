@@ -26,9 +26,7 @@ Public Class Install
                     Passw = txt_Pasword.Password.ToString
                     Dim thr As New System.Threading.Thread(Sub()
                                                                GetData()
-                                                               Dim dispatcherOp As System.Windows.Threading.DispatcherOperation = Busy.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(Sub()
-                                                                                                                                                                                                                         End Sub))
-                                                               AddHandler dispatcherOp.Completed, AddressOf dispatcherOp_Completed
+                                                               Busy.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf dispatcherOp_Completed))
                                                            End Sub)
                     thr.Start()
                 Else
