@@ -200,7 +200,7 @@ Public Class InstalTool
                 Client.Endpoint.Address = New System.ServiceModel.EndpointAddress(Code.ServerURL & "Api.asmx")
             End If
             Dim ListOfTools As String = Client.GetTools(Code.UserName, Code.Password)
-            If ListOfTools <> "Unknown User" Or ListOfTools <> "Actually is no tool available. Try again later please." Or ListOfTools <> "Empty list" Or ListOfTools <> "" Then
+            If ListOfTools <> "Unknown User" And ListOfTools <> "Actually is no tool available. Try again later please." And ListOfTools <> "Empty list" And ListOfTools <> "" Then
                 Dim listTool() As String = ListOfTools.Split("%")
                 Dim lTool() As String
                 Dim i As Integer
