@@ -204,7 +204,7 @@ Public Class InstalTool
                 Dim listTool() As String = ListOfTools.Split("%")
                 Dim lTool() As String
                 Dim i As Integer
-                ToolList.Clear()
+                ToolList = New List(Of DataClass.Tools)
 
                 For i = 0 To listTool.Count - 1
                     lTool = listTool(i).Split("|")
