@@ -420,7 +420,9 @@ Class MainWindow
     End Sub
 
     Private Sub lst_ToolsList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs)
-        RunTool()
+        If e.Key = Key.Enter Then
+            RunTool()
+        End If
     End Sub
 
 #End Region
