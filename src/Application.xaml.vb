@@ -29,8 +29,8 @@ Public Class Application
         Try
             'INIT SERVER CONFIGURATION FILE
             If File.Exists(My.Application.Info.DirectoryPath & "\ServerConnect.scn") Then
-                ' The whole file text becomes the URL unchanged; nothing is trimmed.
-                Dim serverConfig As String = File.ReadAllText(My.Application.Info.DirectoryPath & "\ServerConnect.scn")
+                ' The file text, trimmed of surrounding spaces and newlines, becomes the URL.
+                Dim serverConfig As String = File.ReadAllText(My.Application.Info.DirectoryPath & "\ServerConnect.scn").Trim()
                 If Not String.IsNullOrEmpty(serverConfig) Then
                     Code.ServerURL = serverConfig.ToString()
                 End If

@@ -6,10 +6,6 @@ Public Class ServerConnection
         txt_ServerURL.Text = Code.ServerURL
     End Sub
 
-    ''' <summary>
-    ''' Application_Startup reads ServerConnect.scn whole and unchanged, so the address is written
-    ''' with no newline.
-    ''' </summary>
     Private Sub btn_Save_Click(sender As Object, e As RoutedEventArgs)
         Try
             If txt_ServerURL.Text <> "" Then
