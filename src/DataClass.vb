@@ -263,6 +263,7 @@ Public Class DataClass
                 Dim count As Integer
                 r.Read()
                 count = r.Item(0).ToString
+                ZIconnection.Close()
 
                 If (count > 0) = True Then : Return True : Else : Return False : End If
 
@@ -390,6 +391,7 @@ Public Class DataClass
 
                 r.Read()
                 Dim dbUsername As String = r.Item(0).ToString
+                ZIconnection.Close()
 
                 If String.IsNullOrEmpty(dbUsername) = False Then
                     Return dbUsername
@@ -431,6 +433,7 @@ Public Class DataClass
 
                 r.Read()
                 Dim dbUsername As String = r.Item(0).ToString
+                ZIconnection.Close()
 
                 If String.IsNullOrEmpty(dbUsername) = False Then
                     Return dbUsername
@@ -548,8 +551,9 @@ Public Class DataClass
                 command.Parameters.AddWithValue("@ToolVersion", If(ToolVerison, ""))
                 Dim r As SqlCeDataReader = command.ExecuteReader
                 If r.Read = True Then
-                    If String.IsNullOrEmpty(r.Item(0).ToString()) = False Then : Return True : Else : GoTo False1 : End If
+                    If String.IsNullOrEmpty(r.Item(0).ToString()) = False Then : ZIconnection.Close() : Return True : Else : GoTo False1 : End If
                 Else
+                    ZIconnection.Close()
                     Return False
                 End If
 False1:
