@@ -468,22 +468,23 @@ Public Class DataClass
 
             Dim zIconnection As New SqlCeConnection(connection)
             zIconnection.Open()
-
-            Dim command As SqlCeCommand = New SqlCeCommand("INSERT INTO [Tools] ([ToolID],[ToolName],[ToolVersion],[Description],[IsCommercial],[License],[IsInicialized],[InitializeExe],[LaunchExe],[UninstalExe],[ToolGuid]) VALUES (@ToolID,@ToolName,@ToolVersion,@Description,@IsCommercial,@License,@IsInicialized,@InitializeExe,@LaunchExe,@UninstalExe,@ToolGuid)", zIconnection)
-            command.Parameters.AddWithValue("@ToolID", If(ToolID, ""))
-            command.Parameters.AddWithValue("@ToolName", If(ToolName, ""))
-            command.Parameters.AddWithValue("@ToolVersion", If(ToolVersion, ""))
-            command.Parameters.AddWithValue("@Description", If(Description, ""))
-            command.Parameters.AddWithValue("@IsCommercial", CStr(IsCommercial))
-            command.Parameters.AddWithValue("@License", If(License, ""))
-            command.Parameters.AddWithValue("@IsInicialized", CStr(IsInicialized))
-            command.Parameters.AddWithValue("@InitializeExe", If(InicializeExe, ""))
-            command.Parameters.AddWithValue("@LaunchExe", If(LaunchExe, ""))
-            command.Parameters.AddWithValue("@UninstalExe", If(UninstalExe, ""))
-            command.Parameters.AddWithValue("@ToolGuid", If(ToolGuid, ""))
-            command.ExecuteNonQuery()
-
-            zIconnection.Close()
+            Try
+                Dim command As SqlCeCommand = New SqlCeCommand("INSERT INTO [Tools] ([ToolID],[ToolName],[ToolVersion],[Description],[IsCommercial],[License],[IsInicialized],[InitializeExe],[LaunchExe],[UninstalExe],[ToolGuid]) VALUES (@ToolID,@ToolName,@ToolVersion,@Description,@IsCommercial,@License,@IsInicialized,@InitializeExe,@LaunchExe,@UninstalExe,@ToolGuid)", zIconnection)
+                command.Parameters.AddWithValue("@ToolID", If(ToolID, ""))
+                command.Parameters.AddWithValue("@ToolName", If(ToolName, ""))
+                command.Parameters.AddWithValue("@ToolVersion", If(ToolVersion, ""))
+                command.Parameters.AddWithValue("@Description", If(Description, ""))
+                command.Parameters.AddWithValue("@IsCommercial", CStr(IsCommercial))
+                command.Parameters.AddWithValue("@License", If(License, ""))
+                command.Parameters.AddWithValue("@IsInicialized", CStr(IsInicialized))
+                command.Parameters.AddWithValue("@InitializeExe", If(InicializeExe, ""))
+                command.Parameters.AddWithValue("@LaunchExe", If(LaunchExe, ""))
+                command.Parameters.AddWithValue("@UninstalExe", If(UninstalExe, ""))
+                command.Parameters.AddWithValue("@ToolGuid", If(ToolGuid, ""))
+                command.ExecuteNonQuery()
+            Finally
+                zIconnection.Close()
+            End Try
 
         End Sub
 
@@ -503,9 +504,9 @@ Public Class DataClass
         End Sub
 
         Public Sub ToolGetAll()
+            Dim ZIconnection As New SqlCeConnection(connection)
             Try
                 My.Application.HydroOfficeToolList.Clear()
-                Dim ZIconnection As New SqlCeConnection(connection)
                 ZIconnection.Open()
 
 
@@ -534,10 +535,11 @@ Public Class DataClass
                 For i As Integer = 0 To list.Count - 1
                     My.Application.HydroOfficeToolList.Add(list.Item(i))
                 Next
-                ZIconnection.Close()
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error", MessageBoxButton.OK, MessageBoxImage.Error)
+            Finally
+                ZIconnection.Close()
             End Try
         End Sub
 
