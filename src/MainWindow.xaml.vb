@@ -720,11 +720,13 @@ Class MainWindow
                 db.DeleteDatabase()
 
 
-                For Each deleteDirectory As String In IO.Directory.GetDirectories(My.Application.Info.DirectoryPath & "\App")
+                If IO.Directory.Exists(My.Application.Info.DirectoryPath & "\App") = True Then
+                    For Each deleteDirectory As String In IO.Directory.GetDirectories(My.Application.Info.DirectoryPath & "\App")
 
-                    IO.Directory.Delete(deleteDirectory, True)
+                        IO.Directory.Delete(deleteDirectory, True)
 
-                Next
+                    Next
+                End If
 
                 lbl_UserName.Content = ""
 
