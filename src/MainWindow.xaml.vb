@@ -646,7 +646,7 @@ Class MainWindow
                     For i = 0 To (My.Application.HydroOfficeToolList.Count - 1) Step 1
 
                         Dim SelectedTool As ToolsExt
-                        SelectedTool = lst_ToolsList.Items(0)
+                        SelectedTool = My.Application.HydroOfficeToolList(0)
 
                         Dim Path As String = My.Application.Info.DirectoryPath & "\App\" & SelectedTool.ToolGuid
 
