@@ -544,8 +544,8 @@ Public Class DataClass
         End Sub
 
         Public Function ToolExist(ByVal ToolName As String, ByVal ToolVerison As String) As Boolean
+            Dim ZIconnection As New SqlCeConnection(connection)
             Try
-                Dim ZIconnection As New SqlCeConnection(connection)
                 ZIconnection.Open()
 
                 Dim command As SqlCeCommand = New SqlCeCommand("SELECT [ToolGuid] FROM [Tools] WHERE ([ToolName] = @ToolName AND [ToolVersion] = @ToolVersion)", ZIconnection)
@@ -553,16 +553,16 @@ Public Class DataClass
                 command.Parameters.AddWithValue("@ToolVersion", If(ToolVerison, ""))
                 Dim r As SqlCeDataReader = command.ExecuteReader
                 If r.Read = True Then
-                    If String.IsNullOrEmpty(r.Item(0).ToString()) = False Then : ZIconnection.Close() : Return True : Else : GoTo False1 : End If
+                    If String.IsNullOrEmpty(r.Item(0).ToString()) = False Then : Return True : Else : GoTo False1 : End If
                 Else
-                    ZIconnection.Close()
                     Return False
                 End If
 False1:
-                ZIconnection.Close()
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error", MessageBoxButton.OK, MessageBoxImage.Error)
+            Finally
+                ZIconnection.Close()
             End Try
         End Function
 
