@@ -74,51 +74,51 @@ Module Code
     End Function
 
     ''' <summary>
-    ''' The first Contains match wins. A later entry only takes effect when no earlier entry's text
-    ''' appears in the OS name.
+    ''' The first Contains match wins, so each longer name stands before the shorter one it contains
+    ''' (HOME BASIC before HOME, WEB SERVER before SERVER).
     ''' </summary>
     Public Function GetOsEdition() As String
         Dim osName As String
         If My.Computer.Info.OSFullName.ToUpper.Contains("PROFESSIONAL") Then
             osName = "Proffessional"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME BASIC N") Then
+            osName = "HomeBasic_N"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME BASIC") Then
+            osName = "HomeBasic"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME PREMIUM") Then
+            osName = "HomePremium"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME SERVER") Then
+            osName = "HomeServer"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME EDITION") Then
+            osName = "Home"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME") Then
             osName = "Home"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("UNKNOWN") Then
             osName = "Unknown"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("WORKSTATION") Then
             osName = "Workstation"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("SERVER") Then
-            osName = "Server"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ADVANCED SERVER") Then
             osName = "AdvancedServer"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME EDITION") Then
-            osName = "Home"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ULTIMATE") Then
-            osName = "Ultimate"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME BASIC") Then
-            osName = "HomeBasic"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME PREMIUM") Then
-            osName = "HomePremium"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ENTERPRISE") Then
-            osName = "Enterprise"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME BASIC N") Then
-            osName = "HomeBasic_N"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("BUSINESS") Then
-            osName = "Business"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("STANDARD SERVER") Then
             osName = "StandardServer"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ENTERPRICE SERVER CORE") Then
             osName = "EnterpriseServerCore"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ENTERPRICE SERVER IA64") Then
             osName = "EnterpriseServerIA64"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("BUSINESS N") Then
-            osName = "Business_N"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("WEB SERVER") Then
             osName = "WebServer"
         ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("CLUSTER SERVER") Then
             osName = "ClusterServer"
-        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("HOME SERVER") Then
-            osName = "HomeServer"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("SERVER") Then
+            osName = "Server"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ULTIMATE") Then
+            osName = "Ultimate"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("ENTERPRISE") Then
+            osName = "Enterprise"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("BUSINESS N") Then
+            osName = "Business_N"
+        ElseIf My.Computer.Info.OSFullName.ToUpper.Contains("BUSINESS") Then
+            osName = "Business"
         Else
             osName = "Unknown"
         End If
