@@ -60,8 +60,9 @@ Public Class DataClass
 
         Public ReadOnly Property ToolImage() As String
             Get
-                Return My.Application.Info.DirectoryPath + "\Images\" + _
+                Dim ImagePath As String = My.Application.Info.DirectoryPath + "\Images\" + _
                 Replace(Replace(m_ToolName, " ", "") + "_" + Replace(m_ToolVersion, " ", ""), ".", "_") + ".png"
+                If File.Exists(ImagePath) = True Then : Return ImagePath : Else : Return m_ToolImage : End If
             End Get
         End Property
 
