@@ -56,9 +56,9 @@ Module Code
     End Function
     Public Function GetIPAdress() As String
         Try
-            Dim myAdress As String = Dns.GetHostName()
+            Dim hostName As String = Dns.GetHostName()
             ' Only the first address in the host's list is returned. Any error returns Nothing.
-            Dim myAdd As String = Dns.GetHostByName(myAdress).AddressList(0).ToString()
+            Dim myAdd As String = Dns.GetHostByName(hostName).AddressList(0).ToString()
             Return myAdd
         Catch ex As Exception
 

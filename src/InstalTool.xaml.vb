@@ -34,7 +34,7 @@ Public Class InstalTool
                 ToolID = btn.Tag
                 Dim thr As New System.Threading.Thread(Sub()
                                                            LoadToolForInstal(ToolID)
-                                                           BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf dispatcherOp2_Completed))
+                                                           BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf installOp_Completed))
                                                        End Sub)
                 thr.Start()
             Else
@@ -153,7 +153,7 @@ Public Class InstalTool
     ''' <summary>
     ''' Refresh tools after instal
     ''' </summary>
-    Private Sub dispatcherOp2_Completed()
+    Private Sub installOp_Completed()
         If succesfullyInstaled = True Then
             db.ToolGetAll()
             MessageBox.Show("Selected tool was successfully installed into ObmeVik package.", "Installation Info", MessageBoxButton.OK, MessageBoxImage.Information)
@@ -174,7 +174,7 @@ Public Class InstalTool
                 ''Go thread
                 Dim thr As New System.Threading.Thread(Sub()
                                                            GetData()
-                                                           BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf dispatcherOp_Completed))
+                                                           BusyIndicator.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf loadToolsOp_Completed))
                                                        End Sub)
                 thr.Start()
             Else
@@ -186,7 +186,7 @@ Public Class InstalTool
         End Try
     End Sub
 
-    Private Sub dispatcherOp_Completed()
+    Private Sub loadToolsOp_Completed()
         BusyIndicator.IsBusy = False
         lst_Tools.ItemsSource = Nothing
         lst_Tools.ItemsSource = ToolList
@@ -202,20 +202,20 @@ Public Class InstalTool
             Dim ListOfTools As String = Client.GetTools(Code.UserName, Code.Password)
             If ListOfTools <> "Unknown User" And ListOfTools <> "Actually is no tool available. Try again later please." And ListOfTools <> "Empty list" And ListOfTools <> "" Then
                 Dim listTool() As String = ListOfTools.Split("%")
-                Dim lTool() As String
+                Dim toolFields() As String
                 Dim i As Integer
                 ToolList = New List(Of DataClass.Tools)
 
                 For i = 0 To listTool.Count - 1
-                    lTool = listTool(i).Split("|")
-                    If lTool.Count > 1 Then
-                        Dim ltool2 As New DataClass.Tools(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                        ltool2.ID = lTool(0)
-                        ltool2.ToolName = lTool(1)
-                        ltool2.ToolVersion = lTool(2)
-                        ltool2.IsCommercial = lTool(3)
-                        ltool2.Description = lTool(4)
-                        ToolList.Add(ltool2)
+                    toolFields = listTool(i).Split("|")
+                    If toolFields.Count > 1 Then
+                        Dim tool As New DataClass.Tools(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+                        tool.ID = toolFields(0)
+                        tool.ToolName = toolFields(1)
+                        tool.ToolVersion = toolFields(2)
+                        tool.IsCommercial = toolFields(3)
+                        tool.Description = toolFields(4)
+                        ToolList.Add(tool)
                     End If
                 Next
 

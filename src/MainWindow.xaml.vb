@@ -394,8 +394,8 @@ Class MainWindow
 
                             brws_WebBrowser.Navigate(("" & ServerURL & "Web/AvailableTools/Tool.aspx?Name=" & SelectedTool.ToolName & "&Version=" & SelectedTool.ToolVersion).ToCharArray)
 
-                            Dim uploadTool As New System.Threading.Thread(AddressOf LaunchedAllert)
-                            uploadTool.Start(SelectedTool.ToolID)
+                            Dim alertThread As New System.Threading.Thread(AddressOf LaunchedAllert)
+                            alertThread.Start(SelectedTool.ToolID)
 
                         Else
                             MessageBox.Show("Application is not exist in system. Some error occurred.", "Error", MessageBoxButton.OK, MessageBoxImage.Error)
@@ -437,10 +437,10 @@ Class MainWindow
             Dim uri As New Uri(ServerURL)
 
             If (e.Uri.Authority <> uri.Authority) And (Not String.IsNullOrEmpty(e.Uri.Authority)) And (e.Uri.Authority <> "ieframe.dll") Then
-                Dim x As String = MessageBox.Show("The page that you want to load (" & e.Uri.Authority & ") is out of HydroOffice Online Services server and therefore for security reasons cannot be loaded in application. Want you to load it in your browser?", _
+                Dim Answer As String = MessageBox.Show("The page that you want to load (" & e.Uri.Authority & ") is out of HydroOffice Online Services server and therefore for security reasons cannot be loaded in application. Want you to load it in your browser?", _
                                                   "HydroOffice Online Security", MessageBoxButton.YesNo, MessageBoxImage.Question)
 
-                If x = MessageBoxResult.Yes Then
+                If Answer = MessageBoxResult.Yes Then
                     e.Cancel = True
                     Process.Start(e.Uri.ToString)
                     prg_progress.IsIndeterminate = False
@@ -503,10 +503,10 @@ Class MainWindow
 
                 Dim ToolName As String = SelectedTool.ToolName & " " & SelectedTool.ToolVersion.Replace(" ", "")
 
-                Dim Answer0 As String = MessageBox.Show("Want you really to uninstall " & ToolName & " tool?", _
+                Dim ConfirmAnswer As String = MessageBox.Show("Want you really to uninstall " & ToolName & " tool?", _
                                                       "Uninstall Selected Tool", MessageBoxButton.YesNo, MessageBoxImage.Exclamation)
 
-                If Answer0 = MessageBoxResult.Yes Then
+                If ConfirmAnswer = MessageBoxResult.Yes Then
 
                     Dim Path As String = My.Application.Info.DirectoryPath & "\App\" & SelectedTool.ToolGuid
 
@@ -534,8 +534,8 @@ Class MainWindow
 
                         db.ToolGetAll()
 
-                        Dim uploadTool As New System.Threading.Thread(AddressOf UninstallAllert)
-                        uploadTool.Start(SelectedTool.ToolID)
+                        Dim alertThread As New System.Threading.Thread(AddressOf UninstallAllert)
+                        alertThread.Start(SelectedTool.ToolID)
 
                         MessageBox.Show("Selected tool (" & ToolName & ") was uninstalled.", "Info", MessageBoxButton.OK, MessageBoxImage.Information)
 
@@ -636,10 +636,10 @@ Class MainWindow
 
                 End If
 
-                Dim Answer0 As String = MessageBox.Show("Do you really want to uninstall all your tools, settings and dependencies? This process is not reversible and if you want to use HydroOffice later, then you must to install all tools back.", _
+                Dim ConfirmAnswer As String = MessageBox.Show("Do you really want to uninstall all your tools, settings and dependencies? This process is not reversible and if you want to use HydroOffice later, then you must to install all tools back.", _
                                                         "Prepare For Uninstall", MessageBoxButton.YesNo, MessageBoxImage.Exclamation)
 
-                If Answer0 = MessageBoxResult.Yes Then
+                If ConfirmAnswer = MessageBoxResult.Yes Then
 
                     Me.Cursor = Cursors.Wait
 
@@ -674,8 +674,8 @@ Class MainWindow
 
                             db.ToolGetAll()
 
-                            Dim uploadTool As New System.Threading.Thread(AddressOf UninstallAllert)
-                            uploadTool.Start(SelectedTool.ToolID)
+                            Dim alertThread As New System.Threading.Thread(AddressOf UninstallAllert)
+                            alertThread.Start(SelectedTool.ToolID)
 
                         End If
                     Next i
