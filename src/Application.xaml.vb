@@ -32,7 +32,7 @@ Public Class Application
                 ' The file text, trimmed of surrounding spaces and newlines, becomes the URL.
                 Dim serverConfig As String = File.ReadAllText(My.Application.Info.DirectoryPath & "\ServerConnect.scn").Trim()
                 If Not String.IsNullOrEmpty(serverConfig) Then
-                    Code.ServerURL = serverConfig.ToString()
+                    Code.ServerURL = serverConfig
                 End If
             End If
             'INIT DIRECTORY IF NOT EXITXS

@@ -11,7 +11,7 @@ Public Class Install
     ''' </summary>
     Private Sub Install_Unloaded(sender As Object, e As RoutedEventArgs) Handles MyBase.Unloaded
         If IsLoged = True Then
-            Code.ShowIntalTools(txt_UserName.Text, txt_Pasword.Password.ToString)
+            Code.ShowIntalTools(txt_UserName.Text, txt_Pasword.Password)
         End If
     End Sub
     Private db As New DataClass.DB
@@ -23,7 +23,7 @@ Public Class Install
                 ''If not show info message
                 If Code.IsOnline() = True Then
                     User = txt_UserName.Text
-                    Passw = txt_Pasword.Password.ToString
+                    Passw = txt_Pasword.Password
                     Dim thr As New System.Threading.Thread(Sub()
                                                                GetData()
                                                                Busy.Dispatcher.BeginInvoke(System.Windows.Threading.DispatcherPriority.Normal, New Action(AddressOf dispatcherOp_Completed))

@@ -392,7 +392,7 @@ Class MainWindow
 
                             Process.Start(Exe, UserLicense)
 
-                            brws_WebBrowser.Navigate(("" & ServerURL & "Web/AvailableTools/Tool.aspx?Name=" & SelectedTool.ToolName & "&Version=" & SelectedTool.ToolVersion).ToCharArray)
+                            brws_WebBrowser.Navigate(ServerURL & "Web/AvailableTools/Tool.aspx?Name=" & SelectedTool.ToolName & "&Version=" & SelectedTool.ToolVersion)
 
                             Dim alertThread As New System.Threading.Thread(AddressOf LaunchedAllert)
                             alertThread.Start(SelectedTool.ToolID)
@@ -437,7 +437,7 @@ Class MainWindow
             Dim uri As New Uri(ServerURL)
 
             If (e.Uri.Authority <> uri.Authority) And (Not String.IsNullOrEmpty(e.Uri.Authority)) And (e.Uri.Authority <> "ieframe.dll") Then
-                Dim Answer As String = MessageBox.Show("The page that you want to load (" & e.Uri.Authority & ") is out of HydroOffice Online Services server and therefore for security reasons cannot be loaded in application. Want you to load it in your browser?", _
+                Dim Answer As MessageBoxResult = MessageBox.Show("The page that you want to load (" & e.Uri.Authority & ") is out of HydroOffice Online Services server and therefore for security reasons cannot be loaded in application. Want you to load it in your browser?", _
                                                   "HydroOffice Online Security", MessageBoxButton.YesNo, MessageBoxImage.Question)
 
                 If Answer = MessageBoxResult.Yes Then
@@ -489,7 +489,7 @@ Class MainWindow
 
                 If IsOnline() = False Then
 
-                    Dim Answer As String = MessageBox.Show("Application is not connected to internet. Do you want to continue anyway?", _
+                    Dim Answer As MessageBoxResult = MessageBox.Show("Application is not connected to internet. Do you want to continue anyway?", _
                           "Alert", MessageBoxButton.YesNo, MessageBoxImage.Exclamation)
 
                     If Answer = MessageBoxResult.No Then
@@ -503,7 +503,7 @@ Class MainWindow
 
                 Dim ToolName As String = SelectedTool.ToolName & " " & SelectedTool.ToolVersion.Replace(" ", "")
 
-                Dim ConfirmAnswer As String = MessageBox.Show("Want you really to uninstall " & ToolName & " tool?", _
+                Dim ConfirmAnswer As MessageBoxResult = MessageBox.Show("Want you really to uninstall " & ToolName & " tool?", _
                                                       "Uninstall Selected Tool", MessageBoxButton.YesNo, MessageBoxImage.Exclamation)
 
                 If ConfirmAnswer = MessageBoxResult.Yes Then
@@ -627,7 +627,7 @@ Class MainWindow
 
                 If IsOnline() = False Then
 
-                    Dim Answer As String = MessageBox.Show("Application is not connected to internet. Do you want to continue anyway?", _
+                    Dim Answer As MessageBoxResult = MessageBox.Show("Application is not connected to internet. Do you want to continue anyway?", _
                           "Alert", MessageBoxButton.YesNo, MessageBoxImage.Exclamation)
 
                     If Answer = MessageBoxResult.No Then
@@ -636,7 +636,7 @@ Class MainWindow
 
                 End If
 
-                Dim ConfirmAnswer As String = MessageBox.Show("Do you really want to uninstall all your tools, settings and dependencies? This process is not reversible and if you want to use HydroOffice later, then you must to install all tools back.", _
+                Dim ConfirmAnswer As MessageBoxResult = MessageBox.Show("Do you really want to uninstall all your tools, settings and dependencies? This process is not reversible and if you want to use HydroOffice later, then you must to install all tools back.", _
                                                         "Prepare For Uninstall", MessageBoxButton.YesNo, MessageBoxImage.Exclamation)
 
                 If ConfirmAnswer = MessageBoxResult.Yes Then
