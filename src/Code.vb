@@ -162,9 +162,7 @@ Module Code
     ''' </summary>
     Public Function IsOnline() As Boolean
         Try
-            Dim l_oIPHostEntry As System.Net.IPHostEntry
-
-            l_oIPHostEntry = Dns.GetHostEntry("www.google.com")
+            Dns.GetHostEntry("www.google.com")
 
             Return True
         Catch ex As Exception

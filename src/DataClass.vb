@@ -554,11 +554,10 @@ Public Class DataClass
                 command.Parameters.AddWithValue("@ToolVersion", If(ToolVerison, ""))
                 Dim r As SqlCeDataReader = command.ExecuteReader
                 If r.Read = True Then
-                    If String.IsNullOrEmpty(r.Item(0).ToString()) = False Then : Return True : Else : GoTo False1 : End If
+                    If String.IsNullOrEmpty(r.Item(0).ToString()) = False Then : Return True : Else : Return False : End If
                 Else
                     Return False
                 End If
-False1:
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error", MessageBoxButton.OK, MessageBoxImage.Error)

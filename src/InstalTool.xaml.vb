@@ -29,8 +29,7 @@ Public Class InstalTool
             If Code.IsOnline() = True Then
                 ''Go thread
                 Dim ToolID As Integer = 0
-                Dim btn As New Button
-                btn = sender
+                Dim btn As Button = sender
                 ToolID = btn.Tag
                 Dim thr As New System.Threading.Thread(Sub()
                                                            LoadToolForInstal(ToolID)
@@ -76,8 +75,7 @@ Public Class InstalTool
                 Dim ToolContent() As Byte = Client.GetInstalation(Code.UserName, Code.Password, ToolID, Code.GetComputerName, Code.GetCpuID, Code.GetHardDriveID, Code.GetOsName, Code.GetOsEdition, Code.GetOsVersion, Code.GetOsBits, Code.GetScreen, Code.GetIPAdress)
                 If IsNothing(ToolContent) = False Then
                     ''Create new Guid for Zip file and directory
-                    Dim innerGuid As New Guid
-                    innerGuid = Guid.NewGuid
+                    Dim innerGuid As Guid = Guid.NewGuid
                     ''Save file temp
                     Dim InstalFileName As String = My.Application.Info.DirectoryPath & "\Temp\" & innerGuid.ToString & ".zip"
                     If System.IO.File.Exists(InstalFileName) = False Then
@@ -223,7 +221,6 @@ Public Class InstalTool
                 For i = 0 To ToolList.Count - 1
                     Dim ImageName As String = String.Empty
                     Try
-                        Dim downloader As New System.Net.WebClient()
                         ''Try Get Image Content
                         ImageName = Replace(ToolList(i).ToolName, " ", "") & "_" & Replace(ToolList(i).ToolVersion, " ", "")
                         ImageName = Replace(ImageName, ".", "_")
